@@ -11,7 +11,7 @@ Public Class FrmSaveType
     ''' <summary>
     ''' Handles the OK button. D_SaveType2 becomes 1 for the first option and 2 for the second.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
+    Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
 
         If rdbSave1.Checked = True Then
             D_SaveType2 = 1
@@ -288,7 +288,7 @@ Public Class FrmSaveType
 
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' 3 marks cancel, distinct from the formats 1 and 2, and setup.ini is left untouched.
         D_SaveType2 = 3
         Me.Close()

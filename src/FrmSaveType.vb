@@ -23,8 +23,6 @@ Public Class FrmSaveType
         ' D_SaveType replaced. Every other line keeps its stored value.
         If Check.Checked = True Then
 
-            Dim FilePath As String = EnvPath & "\setup.ini"   'テキストファイルのパス
-
             Dim GetFileData As String
             Dim data As String
 
